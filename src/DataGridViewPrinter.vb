@@ -44,6 +44,13 @@ Public Class DataGridViewPrinter
         Dim columns As New List(Of DataGridViewColumn)
         Dim width As Integer = 0
 
+        'Hundredths of an inch, the unit of the page settings, as points scaled by 72/100: Mono's
+        'printing draws text in points whatever the page unit is, and shapes in the page unit. Mono
+        'hands the same Graphics to every page, so its state is restored at the end.
+        Dim state As Drawing2D.GraphicsState = g.Save()
+        g.PageUnit = GraphicsUnit.Point
+        g.ScaleTransform(0.72F, 0.72F)
+
         For Each column As DataGridViewColumn In mGrid.Columns
             If column.Visible Then
                 columns.Add(column)
@@ -90,6 +97,7 @@ Public Class DataGridViewPrinter
         If mWithPaging Then
             g.DrawString("Page " & mPage, mGrid.Font, Brushes.Black, left, bottom)
         End If
+        g.Restore(state)
 
         If mRow < mGrid.Rows.Count Then Return True
 
