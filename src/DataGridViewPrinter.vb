@@ -2,7 +2,7 @@
 ''' Prints a DataGridView, one page on each call of DrawDataGridView from the document's
 ''' PrintPage: the title on the first page, the column headers, as many rows as fit inside the
 ''' margins, and the page number. Sizes on the grid, in pixels, are drawn as hundredths of an
-''' inch. It returns True while rows remain; after the last page a new print job starts again
+''' inch, the page unit of a printer. It returns True while rows remain; after the last page a new print job starts again
 ''' from the first row.
 ''' </summary>
 Public Class DataGridViewPrinter
@@ -38,18 +38,14 @@ Public Class DataGridViewPrinter
     End Sub
 
     Public Function DrawDataGridView(ByVal g As Graphics) As Boolean
-        Dim page As Rectangle = mDocument.DefaultPageSettings.Bounds
-        Dim margins As Margins = mDocument.DefaultPageSettings.Margins
+        Dim settings As PageSettings = mDocument.DefaultPageSettings
+        Dim margins As Margins = settings.Margins
+        'The paper, turned for landscape (Mono's PageSettings.Bounds leaves out the margins)
+        Dim page As New Size(settings.PaperSize.Width, settings.PaperSize.Height)
+        If settings.Landscape Then page = New Size(page.Height, page.Width)
         Dim rowHeight As Integer = mGrid.RowTemplate.Height
         Dim columns As New List(Of DataGridViewColumn)
         Dim width As Integer = 0
-
-        'Hundredths of an inch, the unit of the page settings, as points scaled by 72/100: Mono's
-        'printing draws text in points whatever the page unit is, and shapes in the page unit. Mono
-        'hands the same Graphics to every page, so its state is restored at the end.
-        Dim state As Drawing2D.GraphicsState = g.Save()
-        g.PageUnit = GraphicsUnit.Point
-        g.ScaleTransform(0.72F, 0.72F)
 
         For Each column As DataGridViewColumn In mGrid.Columns
             If column.Visible Then
@@ -69,12 +65,12 @@ Public Class DataGridViewPrinter
         mPage += 1
 
         If mWithTitle And mPage = 1 Then
-            Dim titleSize As SizeF = g.MeasureString(mTitle, mTitleFont)
+            Dim titleHeight As Single = mTitleFont.GetHeight(100)
 
-            Using titleBrush As New SolidBrush(mTitleColor)
-                g.DrawString(mTitle, mTitleFont, titleBrush, left + (width - titleSize.Width) / 2, top)
+            Using titleBrush As New SolidBrush(mTitleColor), titleFormat As New StringFormat With {.Alignment = StringAlignment.Center}
+                DrawText(g, mTitle, mTitleFont, titleBrush, New RectangleF(left, top, width, titleHeight), titleFormat)
             End Using
-            top += titleSize.Height + rowHeight / 2
+            top += titleHeight + rowHeight / 2
         End If
 
         Dim x As Single = left
@@ -95,9 +91,8 @@ Public Class DataGridViewPrinter
         Loop
 
         If mWithPaging Then
-            g.DrawString("Page " & mPage, mGrid.Font, Brushes.Black, left, bottom)
+            DrawText(g, "Page " & mPage, mGrid.Font, Brushes.Black, New RectangleF(left, bottom, width, rowHeight), mCellFormat)
         End If
-        g.Restore(state)
 
         If mRow < mGrid.Rows.Count Then Return True
 
@@ -111,7 +106,20 @@ Public Class DataGridViewPrinter
 
         g.FillRectangle(background, x, y, width, height)
         g.DrawRectangle(Pens.Black, x, y, width, height)
-        g.DrawString(text, mGrid.Font, Brushes.Black, New RectangleF(x + 2, y, width - 4, height), mCellFormat)
+        DrawText(g, text, mGrid.Font, Brushes.Black, New RectangleF(x + 2, y, width - 4, height), mCellFormat)
+    End Sub
+
+    ''' <summary>
+    ''' Draws text as a path, in hundredths of an inch like the lines: Mono's printing draws a
+    ''' string in points whatever the page unit is, but a path in the page unit.
+    ''' </summary>
+    Private Sub DrawText(ByVal g As Graphics, ByVal text As String, ByVal font As Font, ByVal brush As Brush, _
+        ByVal layout As RectangleF, ByVal format As StringFormat)
+
+        Using path As New Drawing2D.GraphicsPath
+            path.AddString(text, font.FontFamily, font.Style, font.SizeInPoints * 100 / 72, layout, format)
+            g.FillPath(brush, path)
+        End Using
     End Sub
 
 End Class
