@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Installs from Debian what PelteRex and its tests need, starts PostgreSQL and CUPS, and creates
-# the database, its login and the tables. Run as root; it can be run again.
+# the databases, their login and the tables. Run as root; it can be run again.
 set -euo pipefail
 cd "$(dirname "$0")"
 
@@ -19,7 +19,10 @@ lpadmin -d PDF
 runuser -u postgres -- psql -q -v ON_ERROR_STOP=1 <<'SQL'
 SELECT 'CREATE ROLE pelterex LOGIN PASSWORD ''pelterex'''
 WHERE NOT EXISTS (SELECT FROM pg_roles WHERE rolname = 'pelterex') \gexec
-SELECT 'CREATE DATABASE pelterex OWNER pelterex'
-WHERE NOT EXISTS (SELECT FROM pg_database WHERE datname = 'pelterex') \gexec
+SELECT 'CREATE DATABASE ' || name || ' OWNER pelterex' FROM (VALUES ('pelterex'), ('pelterex_test')) AS db(name)
+WHERE NOT EXISTS (SELECT FROM pg_database WHERE datname = name) \gexec
 SQL
-PGPASSWORD=pelterex psql -q -v ON_ERROR_STOP=1 -h localhost -U pelterex -d pelterex -f src/schema.sql
+# pelterex_test is the tests' own (tests/App.config).
+for db in pelterex pelterex_test; do
+    PGPASSWORD=pelterex PGOPTIONS="-c client_min_messages=warning" psql -q -v ON_ERROR_STOP=1 -h localhost -U pelterex -d $db -f src/schema.sql
+done
