@@ -2,8 +2,8 @@
 ''' Prints a DataGridView, one page on each call of DrawDataGridView from the document's
 ''' PrintPage: the title on the first page, the column headers, as many rows as fit inside the
 ''' margins, and the page number. Sizes on the grid, in pixels, are drawn as hundredths of an
-''' inch, the page unit of a printer. It returns True while rows remain; after the last page a new print job starts again
-''' from the first row.
+''' inch, the page unit of a printer. It returns True while rows remain; after the last page a
+''' new print job starts again from the first row.
 ''' </summary>
 Public Class DataGridViewPrinter
 
