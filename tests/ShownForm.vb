@@ -1,7 +1,7 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The program's FormPegawai, shown as a user sees it, against the database of src/App.config.
+''' The program's FormPegawai, shown as a user sees it, against the database of tests/App.config.
 ''' A timer on the form's thread answers the dialogs that it opens, in order, and keeps their
 ''' messages; a dialog with no answer left is closed and its message kept all the same.
 ''' </summary>
