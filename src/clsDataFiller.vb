@@ -1,9 +1,7 @@
 Public Class clsDataFiller
 
-    Private ReadOnly mDSN As String
-
+    'FormPegawai creates it with its DSN; it keeps nothing, since nothing reads it back.
     Public Sub New(ByVal dsn As String)
-        mDSN = dsn
     End Sub
 
 End Class
