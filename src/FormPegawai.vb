@@ -501,13 +501,14 @@ Public Class FormPegawai
 
             idEncrypt = EncryptKodePegawai(Kode_Pegawai.Text.Trim)
 
-            ' Only name, city and the derived code are changed. kode_pegawai is the lookup key,
-            ' and the birth date is written only to the log row.
+            ' Name, birth date, city and the derived code are changed. kode_pegawai is the lookup
+            ' key; a code that matches no active row is refused, and no log row is written.
             strsql = "UPDATE tblPegawai SET kode_pegawai_en = '" & idEncrypt.ToString.Trim & _
                       "', nama_pegawai = '" & SqlText(Nama_Pegawai.Text.Trim) & _
+                      "', tanggal_lahir = '" & Format(Tanggal_Lahir.Value, "yyyy-MM-dd") & _
                       "', kota_lahir = '" & SqlText(Kota_Lahir.Text.Trim) & _
                       "' WHERE kode_pegawai = '" & SqlText(Kode_Pegawai.Text.Trim) & "' AND isdisabled = 0"
-            clsBase.Insert_Update_Delete_Data1(strsql)
+            If Not clsBase.Insert_Update_Delete_Data1(strsql) Then Throw New Exception("Kode Pegawai tidak ditemukan")
 
             '-------------------- simpan log -------------------------
             strsql = " INSERT INTO tblPegawai_log  " & _

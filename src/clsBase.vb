@@ -78,17 +78,18 @@ Public Class clsBase
         Return table.Rows(0)(0).ToString
     End Function
 
+    ''' <summary>
+    ''' Runs the statement. True when it touched a row.
+    ''' </summary>
     Public Shared Function Insert_Update_Delete_Data1(ByVal sql As String) As Boolean
         Dim conn As New OleDbConnection(DSN)
 
         Try
             conn.Open()
-            Call New OleDbCommand(sql, conn).ExecuteNonQuery()
+            Return New OleDbCommand(sql, conn).ExecuteNonQuery() > 0
         Finally
             conn.Close()
         End Try
-
-        Return True
     End Function
 
 End Class

@@ -105,23 +105,32 @@ Public Class FormPegawaiTests
     End Sub
 
     <Fact>
-    Public Sub Update_WritesNameCityAndCodeAndLogsIt()
+    Public Sub Update_WritesNameDateCityAndCodeAndLogsIt_RefusesAnUnknownCode()
         Exec("INSERT INTO tblPegawai VALUES ('A1', '', 'Budi', '1990-05-17', 'Jakarta', 0)")
 
         Using shown As New ShownForm
             With shown.Form
                 shown.ClickRow(0)
                 .Nama_Pegawai.Text = "Budi Baru"
+                .Tanggal_Lahir.Value = #6/18/1991#
                 .Kota_Lahir.Text = "Bogor"
                 shown.Click(.btnUpdate, DialogResult.OK)
 
-                Assert.Equal({"Data telah diupdate"}, shown.Messages)
-                Assert.Equal({"A1|133101|Budi Baru|1990-05-17|Bogor|0"}, Rows("SELECT * FROM tblPegawai"))
-                Assert.Equal({"A1|133101|Budi Baru|1990-05-17|Bogor|Update|0"}, Rows(LogColumns))
+                Assert.Equal({"A1|133101|Budi Baru|1991-06-18|Bogor|0"}, Rows("SELECT * FROM tblPegawai"))
+                Assert.Equal({"A1|133101|Budi Baru|1991-06-18|Bogor|Update|0"}, Rows(LogColumns))
                 Assert.Equal("Budi Baru", .dgvPegawai.Rows(0).Cells("nama_pegawai").Value)
                 Assert.Equal({"", "", ""}, {.Kode_Pegawai.Text, .Nama_Pegawai.Text, .Kota_Lahir.Text})
                 Assert.True(.Kode_Pegawai.Enabled)
+
+                .Kode_Pegawai.Text = "Z9"
+                .Nama_Pegawai.Text = "Zed"
+                .Kota_Lahir.Text = "Solo"
+                shown.Click(.btnUpdate, DialogResult.OK)
+
+                Assert.Equal({"A1|Budi Baru"}, Rows("SELECT kode_pegawai, nama_pegawai FROM tblPegawai"))
+                Assert.Single(Rows(LogColumns))
             End With
+            Assert.Equal({"Data telah diupdate", "Data tidak bisa diupdate!!" & vbCrLf & "Kode Pegawai tidak ditemukan"}, shown.Messages)
         End Using
     End Sub
 
