@@ -20,14 +20,14 @@ Public Class FormPegawai
     'Loaded Data Declaration
     '------------------------------------------------------------------------------------------------------------------------
     Private Event FormBeforeOpenRow(ByRef id As Object)
-    Private Event FormAfterOpenRow(ByRef id1 As Object)
+    Private Event FormAfterOpenRow(ByRef id As Object)
 
 
     '------------------------------------------------------------------------------------------------------------------------
     'Save Data Declaration
     '------------------------------------------------------------------------------------------------------------------------
     Private Event FormBeforeSave(ByRef id As Object)
-    Private Event FormAfterSave(ByRef id1 As Object, ByVal result As clsBase.FormSaveResult)
+    Private Event FormAfterSave(ByRef id As Object, ByVal result As clsBase.FormSaveResult)
 
     '------------------------------------------------------------------------------------------------------------------------
     'Editing Data Declaration
@@ -261,11 +261,11 @@ Public Class FormPegawai
     As Boolean
 
         Dim conn As New OleDbConnection(clsBase.DSN)
-        Dim id1 As String
+        Dim id As String
 
 
         ' The code is read from the grid cell, not from the input box.
-        id1 = dgvPegawai.Rows(rowIndex).Cells("kode_pegawai").Value
+        id = dgvPegawai.Rows(rowIndex).Cells("kode_pegawai").Value
 
         Cursor = Cursors.WaitCursor
 
@@ -275,7 +275,7 @@ Public Class FormPegawai
         Try
             conn.Open()
 
-            Call FormPegawai_OpenRowHeader(id1, conn)
+            Call FormPegawai_OpenRowHeader(id, conn)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Form Pegawai: FormPegawai_OpenRow()", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -286,14 +286,14 @@ Public Class FormPegawai
         End Try
 
         'Send some data to whoever handles the event
-        RaiseEvent FormAfterOpenRow(id1)
+        RaiseEvent FormAfterOpenRow(id)
 
         Cursor = Cursors.Arrow
 
         Return True
     End Function
 
-    Private Function FormPegawai_OpenRowHeader(ByVal id1 As String, ByVal dbConn As OleDbConnection) _
+    Private Function FormPegawai_OpenRowHeader(ByVal id As String, ByVal dbConn As OleDbConnection) _
     As Boolean
         Dim ret As Boolean = False
         Dim dbcmd As New OleDbCommand("SELECT * FROM tblPegawai WHERE kode_pegawai = ? AND isdisabled = 0", dbConn)
@@ -303,7 +303,7 @@ Public Class FormPegawai
             .CommandType = CommandType.Text
             ' OleDb matches parameters to "?" by position, not by name, so the order of
             ' AddWithValue calls must follow the placeholders. A Nothing id becomes "".
-            .Parameters.AddWithValue("@kode_pegawai", If(id1, ""))
+            .Parameters.AddWithValue("@kode_pegawai", If(id, ""))
         End With
         Dim dbadapter As New OleDbDataAdapter(dbcmd)
 
@@ -393,7 +393,7 @@ Public Class FormPegawai
         Return ret
     End Function
 
-    Private Function EncryptKodePegawai(ByVal id1 As String) As String
+    Private Function EncryptKodePegawai(ByVal id As String) As String
 
         'kode_pegawai, kode_pegawai_en
 
@@ -401,12 +401,12 @@ Public Class FormPegawai
         Dim res As String = ""
         Dim tmp As String = ""
 
-        For i = 0 To Len(id1) - 1
+        For i = 0 To Len(id) - 1
             ' Each character becomes its character code times 2 plus 3, written as decimal digits
             ' with no separator. For example, "A1" gives 65*2+3 = 133 and 49*2+3 = 101, so the
             ' result is "133101". A hyphen (45) gives only two digits (93), so digit counts vary
             ' per character. Empty input returns "".
-            tmp = Asc(id1.Chars(i)) * 2 + 3
+            tmp = Asc(id.Chars(i)) * 2 + 3
 
             res = res + tmp
         Next
@@ -716,7 +716,7 @@ Public Class FormPegawai
         InitLayoutUI()
     End Sub
 
-    Private Sub FormPegawai_FormAfterOpenRow(ByRef id1 As Object) Handles Me.FormAfterOpenRow
+    Private Sub FormPegawai_FormAfterOpenRow(ByRef id As Object) Handles Me.FormAfterOpenRow
         ' The code box is locked once a row is open because the code is the key that Update and
         ' Delete match on. BindingBlank unlocks it again.
         Kode_Pegawai.Enabled = False
@@ -747,7 +747,7 @@ Public Class FormPegawai
     ''' <summary>
     ''' Clears the inputs and reloads the grid so the saved row appears in it with the new count.
     ''' </summary>
-    Private Sub FormPegawai_FormAfterSave(ByRef id1 As Object, ByVal result As clsBase.FormSaveResult) Handles Me.FormAfterSave
+    Private Sub FormPegawai_FormAfterSave(ByRef id As Object, ByVal result As clsBase.FormSaveResult) Handles Me.FormAfterSave
         'disini logika setelah terjadi editing
 
         Call BindingStop()
