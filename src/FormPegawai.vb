@@ -237,9 +237,9 @@ Public Class FormPegawai
             strorderby = "kode_pegawai DESC"
 
             If FILTER_QUERY_MODE = True Then
-                clsBase.DataFill1(tblPegawai, "SELECT * FROM tblPegawai", FormPegawai_Search, "")
+                clsBase.DataFill(tblPegawai, "SELECT * FROM tblPegawai", FormPegawai_Search, "")
             Else
-                clsBase.DataFill1(tblPegawai, "SELECT * FROM tblPegawai", mFilter, strorderby)
+                clsBase.DataFill(tblPegawai, "SELECT * FROM tblPegawai", mFilter, strorderby)
 
             End If
 
@@ -434,7 +434,7 @@ Public Class FormPegawai
 
             idEncrypt = EncryptKodePegawai(Kode_Pegawai.Text.Trim)
 
-            exist = clsBase.GetString1("SELECT kode_pegawai FROM tblPegawai WHERE kode_pegawai = '" & SqlText(Kode_Pegawai.Text.Trim) & "' AND isdisabled = 0", "", "")
+            exist = clsBase.GetString("SELECT kode_pegawai FROM tblPegawai WHERE kode_pegawai = '" & SqlText(Kode_Pegawai.Text.Trim) & "' AND isdisabled = 0", "", "")
 
             ' Only active rows (isdisabled = 0) count as duplicates. An existing code is refused
             ' here and has to go through Update instead.
@@ -450,7 +450,7 @@ Public Class FormPegawai
              "(kode_pegawai,kode_pegawai_en,nama_pegawai,tanggal_lahir,kota_lahir,isdisabled)  " & _
                          "VALUES('" & SqlText(Kode_Pegawai.Text.Trim()) & "','" & idEncrypt.ToString.Trim() & "','" & _
                                   SqlText(Nama_Pegawai.Text.Trim) & "','" & Format(Tanggal_Lahir.Value, "yyyy-MM-dd") & "','" & SqlText(Kota_Lahir.Text.Trim()) & "', 0)"
-                clsBase.Insert_Update_Delete_Data1(strsql)
+                clsBase.Insert_Update_Delete_Data(strsql)
 
                 '-------------------- simpan log -------------------------
                 strsql = " INSERT INTO tblPegawai_log  " & _
@@ -458,7 +458,7 @@ Public Class FormPegawai
                          "VALUES('" & SqlText(Kode_Pegawai.Text.Trim()) & "','" & idEncrypt.ToString.Trim() & "','" & _
                                   SqlText(Nama_Pegawai.Text.Trim) & "','" & Format(Tanggal_Lahir.Value, "yyyy-MM-dd") & "','" & SqlText(Kota_Lahir.Text.Trim()) & "','Insert','" & _
                                   Now & "', 0)"
-                clsBase.Insert_Update_Delete_Data1(strsql)
+                clsBase.Insert_Update_Delete_Data(strsql)
                 '-------------------- simpan log -------------------------
 
                 save_result = clsBase.FormSaveResult.SaveSuccess
@@ -508,7 +508,7 @@ Public Class FormPegawai
                       "', tanggal_lahir = '" & Format(Tanggal_Lahir.Value, "yyyy-MM-dd") & _
                       "', kota_lahir = '" & SqlText(Kota_Lahir.Text.Trim) & _
                       "' WHERE kode_pegawai = '" & SqlText(Kode_Pegawai.Text.Trim) & "' AND isdisabled = 0"
-            If Not clsBase.Insert_Update_Delete_Data1(strsql) Then Throw New Exception("Kode Pegawai tidak ditemukan")
+            If Not clsBase.Insert_Update_Delete_Data(strsql) Then Throw New Exception("Kode Pegawai tidak ditemukan")
 
             '-------------------- simpan log -------------------------
             strsql = " INSERT INTO tblPegawai_log  " & _
@@ -516,7 +516,7 @@ Public Class FormPegawai
                      "VALUES('" & SqlText(Kode_Pegawai.Text.Trim()) & "','" & idEncrypt.ToString.Trim() & "','" & _
                               SqlText(Nama_Pegawai.Text.Trim) & "','" & Format(Tanggal_Lahir.Value, "yyyy-MM-dd") & "','" & SqlText(Kota_Lahir.Text.Trim()) & "','Update','" & _
                               Now & "', 0)"
-            clsBase.Insert_Update_Delete_Data1(strsql)
+            clsBase.Insert_Update_Delete_Data(strsql)
             '-------------------- simpan log -------------------------
 
             save_result = clsBase.FormSaveResult.SaveSuccess
@@ -573,7 +573,7 @@ Public Class FormPegawai
             ' The row to delete comes from the grid's current row. The log row below takes its
             ' text fields from the input boxes as they stand.
             strsql = "DELETE FROM tblPegawai WHERE kode_pegawai = '" & SqlText(id) & "' AND isdisabled = 0"
-            clsBase.Insert_Update_Delete_Data1(strsql)
+            clsBase.Insert_Update_Delete_Data(strsql)
 
             '-------------------- simpan log -------------------------
             strsql = " INSERT INTO tblPegawai_log  " & _
@@ -581,7 +581,7 @@ Public Class FormPegawai
                      "VALUES('" & SqlText(Kode_Pegawai.Text.Trim()) & "','" & EncryptKodePegawai(id) & "','" & _
                               SqlText(Nama_Pegawai.Text.Trim) & "','" & Format(Tanggal_Lahir.Value, "yyyy-MM-dd") & "','" & SqlText(Kota_Lahir.Text.Trim()) & "','Delete','" & _
                               Now & "', 0)"
-            clsBase.Insert_Update_Delete_Data1(strsql)
+            clsBase.Insert_Update_Delete_Data(strsql)
             '-------------------- simpan log -------------------------
 
             'Ini buat ngatur rownya, kalau rowsnya lebih dari 1 maka di next,prev ,last, etc

@@ -48,15 +48,11 @@ Public Class clsBase
         Return column
     End Function
 
-    Public Shared Function DataFill(ByVal table As DataTable, ByVal sql As String, ByVal filter As String, ByVal sort As String) As Boolean
-        Return DataFill1(table, sql, filter, sort)
-    End Function
-
     ''' <summary>
     ''' Adds the rows of sql, with WHERE filter and ORDER BY sort where those are not empty, to
     ''' table. The adapter opens and closes the connection itself.
     ''' </summary>
-    Public Shared Function DataFill1(ByVal table As DataTable, ByVal sql As String, ByVal filter As String, ByVal sort As String) As Boolean
+    Public Shared Function DataFill(ByVal table As DataTable, ByVal sql As String, ByVal filter As String, ByVal sort As String) As Boolean
         If filter <> "" Then sql &= " WHERE " & filter
         If sort <> "" Then sql &= " ORDER BY " & sort
 
@@ -69,10 +65,10 @@ Public Class clsBase
     ''' <summary>
     ''' The first value of the first row as text, or "" where there is none.
     ''' </summary>
-    Public Shared Function GetString1(ByVal sql As String, ByVal filter As String, ByVal sort As String) As String
+    Public Shared Function GetString(ByVal sql As String, ByVal filter As String, ByVal sort As String) As String
         Dim table As New DataTable
 
-        DataFill1(table, sql, filter, sort)
+        DataFill(table, sql, filter, sort)
         If table.Rows.Count = 0 Then Return ""
 
         Return table.Rows(0)(0).ToString
@@ -81,7 +77,7 @@ Public Class clsBase
     ''' <summary>
     ''' Runs the statement. True when it touched a row.
     ''' </summary>
-    Public Shared Function Insert_Update_Delete_Data1(ByVal sql As String) As Boolean
+    Public Shared Function Insert_Update_Delete_Data(ByVal sql As String) As Boolean
         Dim conn As New OleDbConnection(DSN)
 
         Try

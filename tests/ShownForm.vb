@@ -64,13 +64,13 @@ Friend Module Db
 
     Public Sub Exec(ByVal sql As String)
         clsBase.clsBase_Load()
-        clsBase.Insert_Update_Delete_Data1(sql)
+        clsBase.Insert_Update_Delete_Data(sql)
     End Sub
 
     ''' <summary>Each row of sql as its values joined by "|", dates as yyyy-MM-dd.</summary>
     Public Function Rows(ByVal sql As String) As String()
         Dim table As New DataTable
-        clsBase.DataFill1(table, sql, "", "")
+        clsBase.DataFill(table, sql, "", "")
         Return table.Rows.Cast(Of DataRow).Select(Function(row) String.Join("|", row.ItemArray.Select( _
             Function(value) If(TypeOf value Is Date, Format(value, "yyyy-MM-dd"), value.ToString)))).ToArray
     End Function
