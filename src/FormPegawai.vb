@@ -200,8 +200,6 @@ Public Class FormPegawai
     'Retrieving: Search, Retrieve
     '------------------------------------------------------------------------------------------------------------------------
     Private Function FormPegawai_Search() As String
-        Dim ret As String = ""
-
         Dim mFilter_Primary As String = ""
         Dim mSortString As String = ""
 
@@ -421,8 +419,8 @@ Public Class FormPegawai
         Dim save_result As clsBase.FormSaveResult
 
 
-        Dim idEncrypt As New Object
-        Dim exist As New Object
+        Dim idEncrypt As String
+        Dim exist As String
         Dim strsql As String = ""
 
 
@@ -448,14 +446,14 @@ Public Class FormPegawai
 
                 strsql = " INSERT INTO tblPegawai  " & _
              "(kode_pegawai,kode_pegawai_en,nama_pegawai,tanggal_lahir,kota_lahir,isdisabled)  " & _
-                         "VALUES('" & SqlText(Kode_Pegawai.Text.Trim()) & "','" & idEncrypt.ToString.Trim() & "','" & _
+                         "VALUES('" & SqlText(Kode_Pegawai.Text.Trim()) & "','" & idEncrypt & "','" & _
                                   SqlText(Nama_Pegawai.Text.Trim) & "','" & Format(Tanggal_Lahir.Value, "yyyy-MM-dd") & "','" & SqlText(Kota_Lahir.Text.Trim()) & "', 0)"
                 clsBase.Insert_Update_Delete_Data(strsql)
 
                 '-------------------- simpan log -------------------------
                 strsql = " INSERT INTO tblPegawai_log  " & _
              "(kode_pegawai,kode_pegawai_en,nama_pegawai,tanggal_lahir,kota_lahir,keterangan,created_modified_date,isdisabled)  " & _
-                         "VALUES('" & SqlText(Kode_Pegawai.Text.Trim()) & "','" & idEncrypt.ToString.Trim() & "','" & _
+                         "VALUES('" & SqlText(Kode_Pegawai.Text.Trim()) & "','" & idEncrypt & "','" & _
                                   SqlText(Nama_Pegawai.Text.Trim) & "','" & Format(Tanggal_Lahir.Value, "yyyy-MM-dd") & "','" & SqlText(Kota_Lahir.Text.Trim()) & "','Insert','" & _
                                   Now & "', 0)"
                 clsBase.Insert_Update_Delete_Data(strsql)
@@ -492,8 +490,7 @@ Public Class FormPegawai
         Dim save_result As clsBase.FormSaveResult
 
 
-        Dim idEncrypt As New Object
-        Dim exist As New Object
+        Dim idEncrypt As String
         Dim strsql As String = ""
 
 
@@ -503,7 +500,7 @@ Public Class FormPegawai
 
             ' Name, birth date, city and the derived code are changed. kode_pegawai is the lookup
             ' key; a code that matches no active row is refused, and no log row is written.
-            strsql = "UPDATE tblPegawai SET kode_pegawai_en = '" & idEncrypt.ToString.Trim & _
+            strsql = "UPDATE tblPegawai SET kode_pegawai_en = '" & idEncrypt & _
                       "', nama_pegawai = '" & SqlText(Nama_Pegawai.Text.Trim) & _
                       "', tanggal_lahir = '" & Format(Tanggal_Lahir.Value, "yyyy-MM-dd") & _
                       "', kota_lahir = '" & SqlText(Kota_Lahir.Text.Trim) & _
@@ -513,7 +510,7 @@ Public Class FormPegawai
             '-------------------- simpan log -------------------------
             strsql = " INSERT INTO tblPegawai_log  " & _
          "(kode_pegawai,kode_pegawai_en,nama_pegawai,tanggal_lahir,kota_lahir,keterangan,created_modified_date,isdisabled)  " & _
-                     "VALUES('" & SqlText(Kode_Pegawai.Text.Trim()) & "','" & idEncrypt.ToString.Trim() & "','" & _
+                     "VALUES('" & SqlText(Kode_Pegawai.Text.Trim()) & "','" & idEncrypt & "','" & _
                               SqlText(Nama_Pegawai.Text.Trim) & "','" & Format(Tanggal_Lahir.Value, "yyyy-MM-dd") & "','" & SqlText(Kota_Lahir.Text.Trim()) & "','Update','" & _
                               Now & "', 0)"
             clsBase.Insert_Update_Delete_Data(strsql)
@@ -541,8 +538,7 @@ Public Class FormPegawai
     End Function
 
     Private Function FormPegawai_Delete() As Boolean
-        Dim result As String = ""
-        Dim id As Object = New Object
+        Dim result As DialogResult
 
         Cursor = Cursors.WaitCursor
 
@@ -883,8 +879,7 @@ Public Class FormPegawai
     Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         ' SetupThePrinting must have created MydgvPrinter first. Each True return makes the
         ' PrintPage event run again for the next page.
-        Dim bContinue As Boolean = MydgvPrinter.DrawDataGridView(e.Graphics)
-        If bContinue Then e.HasMorePages = True
+        If MydgvPrinter.DrawDataGridView(e.Graphics) Then e.HasMorePages = True
     End Sub
 
 
